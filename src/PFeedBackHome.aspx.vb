@@ -26,29 +26,32 @@ Partial Class PF_PFeedBackHome
     End Sub
 
 
-    <WebMethod()>
+    <WebMethod(EnableSession:=True)>
     Public Shared Function CancelFeedBack(spfbSlNo As String, sUserCode As String) As String
 
         Dim objPFDto As New PFeedBackDto
         Dim objPatientFeedBackBLL As New PatientFeedBackBLL 'For add to database
         Dim objGenFun As New GenFunction
+        objGenFun.CheckSession()
         objPFDto.FeedBackSlNo = CLng(spfbSlNo)
         objPFDto.ClosedStatus = False
         objPFDto.CancelledStatus = True
-        objPFDto.CancelledUser = sUserCode
-        objPFDto.UserCode = sUserCode
+        objPFDto.CancelledUser = HttpContext.Current.Session("UserCode")
+        objPFDto.UserCode = HttpContext.Current.Session("UserCode")
 
         objPatientFeedBackBLL.CancelFeedBack(objPFDto)
+        Return "success"
 
     End Function
 
-    <WebMethod()>
+    <WebMethod(EnableSession:=True)>
     Public Shared Function GenerateFeedBack(sPtNo As String, sIpNo As String, sFormSlNo As String, sEmpNo As String, sType As String, sAdmtDate As String) As String
 
         Dim objPFDto As New PFeedBackDto
 
         Dim objPatientFeedBackBLL As New PatientFeedBackBLL 'For add to database
         Dim objGenFun As New GenFunction
+        objGenFun.CheckSession()
 
         Dim GSuccessMsg As String
 

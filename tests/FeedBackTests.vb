@@ -8,7 +8,8 @@ Public Class FeedBackTests
         Return objClient.PostAsync("/PF/PFeedBackHome.aspx/" & sMethod, New StringContent(sJson, Encoding.UTF8, "application/json")).Result
     End Function
 
-    Private Function Generate(sPtNo As String, sIpNo As String, sFormSlNo As String, sType As String, sAdmtDate As String) As HttpResponseMessage
+    Private Function Generate(sPtNo As String, sIpNo As String, sFormSlNo As String, sType As String, sAdmtDate As String, Optional bSignIn As Boolean = True) As HttpResponseMessage
+        If bSignIn Then objClient.GetAsync("/Login.aspx?UserCode=U8&HoCode=H").Wait()
         Return Post("GenerateFeedBack", $"{{""sPtNo"":""{sPtNo}"",""sIpNo"":""{sIpNo}"",""sFormSlNo"":""{sFormSlNo}"",""sEmpNo"":""E1"",""sType"":""{sType}"",""sAdmtDate"":""{sAdmtDate}""}}")
     End Function
 
@@ -28,8 +29,10 @@ Public Class FeedBackTests
     End Function
 
     <Fact>
-    Public Sub PageSendsToSignInThenShowsHospitalSettingDateAndUser()
-        Assert.Equal("/Login.aspx", objClient.GetAsync("/PF/PFeedBackHome.aspx").Result.Headers.Location.ToString())
+    Public Sub PageAndWebMethodsSendToSignInThenPageShowsHospitalSettingDateAndUser()
+        For Each objResponse In {objClient.GetAsync("/PF/PFeedBackHome.aspx").Result, Generate(sPatient, "", "5", "O", "", False), Post("CancelFeedBack", "{""spfbSlNo"":""0"",""sUserCode"":""U9""}")}
+            Assert.Equal("/Login.aspx", objResponse.Headers.Location?.ToString())
+        Next
         Query("INSERT OR REPLACE INTO PFOPDRoomSettings VALUES ('HY', 'Y')")
         For Each sHoCode As String In {"HY", "HN"}
             objClient.GetAsync("/Login.aspx?UserCode=U7&HoCode=" & sHoCode).Wait()
@@ -61,10 +64,10 @@ Public Class FeedBackTests
     End Sub
 
     <Fact>
-    Public Sub CancelFeedBackMarksOnlyThatFeedBackCancelledByTheUser()
+    Public Sub CancelFeedBackMarksOnlyThatFeedBackCancelledByTheSignedInUser()
         Generate(sPatient & "A*" & sPatient & "B", "", "5", "O", "")
         Dim sSlNo As String = Query("SELECT min(FeedBackSlNo) FROM PFeedBack WHERE PatientNo LIKE @p0")
-        Post("CancelFeedBack", $"{{""spfbSlNo"":""{sSlNo}"",""sUserCode"":""U8""}}").EnsureSuccessStatusCode()
+        Post("CancelFeedBack", $"{{""spfbSlNo"":""{sSlNo}"",""sUserCode"":""U9""}}").EnsureSuccessStatusCode()
         Assert.Equal("0 1 U8 U8|0 0  ", Query("SELECT ClosedStatus, CancelledStatus, CancelledUser, UserCode FROM PFeedBack WHERE PatientNo LIKE @p0 ORDER BY PatientNo"))
     End Sub
 End Class

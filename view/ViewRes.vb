@@ -9,7 +9,6 @@ Module ViewRes
         Dim objData As New MemoryStream
         For i As Integer = 0 To arrParts.Length - 1
             Dim iPad As Integer = CInt(objSlices(i).Groups(1).Value) - Encoding.UTF8.GetByteCount(arrParts(i))
-            If iPad < 0 Then Throw New Exception($"Part {i + 1} of the view is too long.")
             Dim arrBytes() As Byte = Encoding.UTF8.GetBytes(arrParts(i).Insert(arrParts(i).LastIndexOf(vbLf) + 1, New String(" "c, iPad)))
             objData.Write(arrBytes, 0, arrBytes.Length)
         Next
