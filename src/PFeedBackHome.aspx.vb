@@ -53,8 +53,6 @@ Partial Class PF_PFeedBackHome
         Dim objGenFun As New GenFunction
         objGenFun.CheckSession()
 
-        Dim GSuccessMsg As String
-
         Dim arrPatients() As String = sPtNo.Split("*"c)
         Dim arrIPNO() As String = sIpNo.Split("*"c)
         Dim arrAdmdate() As String = sAdmtDate.Split("*"c)
@@ -75,8 +73,7 @@ Partial Class PF_PFeedBackHome
             objPatientFeedBackBLL.InsertFeedBack(objPFDto)
         Next
 
-        GSuccessMsg = "success" 'Generate FeedBack Screen MSG
-        Return GSuccessMsg
+        Return "success" 'Generate FeedBack Screen MSG
 
     End Function
 
